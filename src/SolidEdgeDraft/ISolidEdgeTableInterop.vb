@@ -110,6 +110,29 @@ Public Interface TableCell
 End Interface
 
 
+''' <summary>
+''' The application's own IID and DispIds for Table are not to be had here: these are placeholders,
+''' so calls reach only an object of this program's own (the stand-in in stubs/).
+''' </summary>
+<ComImport,
+ Guid("5E1E9F26-7AE0-414E-A9F7-2FFC05752935"),
+ InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
+ TypeIdentifier>
+Public Interface Table
+    <DispId(101)>
+    ReadOnly Property Titles() As <MarshalAs(UnmanagedType.Interface)> TableTitles
+    <DispId(102)>
+    ReadOnly Property Columns() As <MarshalAs(UnmanagedType.Interface)> TableColumns
+    <DispId(103)>
+    ReadOnly Property Rows() As <MarshalAs(UnmanagedType.Interface)> TableRows
+    <DispId(104)>
+    Function Item(
+        <[In], MarshalAs(UnmanagedType.Struct)>
+        ByVal Row As Object,
+        <[In], MarshalAs(UnmanagedType.Struct)>
+        ByVal Column As Object) As <MarshalAs(UnmanagedType.Interface)> TableCell
+End Interface
+
 <ComImport,
  Guid("E4A4AD23-0349-42E8-826A-AD0EE7ECC46C"),
  InterfaceType(ComInterfaceType.InterfaceIsIDispatch),

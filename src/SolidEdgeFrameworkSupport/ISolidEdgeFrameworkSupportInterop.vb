@@ -31,4 +31,34 @@ Public Interface CornerAnnotations
         ByVal Index As Object) As <MarshalAs(UnmanagedType.Interface)> CornerAnnotation
 End Interface
 
+''' <summary>
+''' The application's own IIDs of Balloon and CornerAnnotation are not to be had here: these are
+''' placeholders. Nothing calls a member of either, so none is declared.
+''' </summary>
+<ComImport,
+ Guid("C1A774B4-2B5C-4F67-888A-E8CFE6767CAE"),
+ InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
+ TypeIdentifier>
+Public Interface Balloon
+End Interface
+
+<ComImport,
+ Guid("12FE79DC-59DF-4B9F-8B4A-5B8954BCB2B1"),
+ InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
+ TypeIdentifier>
+Public Interface CornerAnnotation
+End Interface
+
+''' <summary>
+''' Represents SolidEdgeFrameworkSupport.TextHorizontalAlignmentConstants. The type library's own
+''' GUID is not to be had here: this one is a placeholder.
+''' </summary>
+<TypeIdentifier("4d6fb321-fdcd-4898-bc42-b8a3ad71118b", "SolidEdgeFrameworkSupport.TextHorizontalAlignmentConstants")>
+Public Enum TextHorizontalAlignmentConstants As Integer
+    igTextHzAlignLeft = 0
+    igTextHzAlignCenter = 1
+    igTextHzAlignRight = 2
+    igTextHzAlignJustify = 16
+End Enum
+
 End Namespace
