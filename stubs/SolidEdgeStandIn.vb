@@ -59,6 +59,8 @@ Public Class Draft
 
     Public Sub New(strFile As String)
         Me.strFile = strFile
+        ' The file keeps its layout: only what the program changes is written differently.
+        objXml.PreserveWhitespace = True
         objXml.Load(strFile)
     End Sub
 
