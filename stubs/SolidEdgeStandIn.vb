@@ -95,6 +95,7 @@ End Class
 
 ''' <summary>An element of the draft file and the draft it belongs to.</summary>
 Public MustInherit Class Knoten
+    Implements IEnumerable
     Protected ReadOnly objDraft As Draft
     Protected ReadOnly objEl As XmlElement
 
@@ -103,14 +104,20 @@ Public MustInherit Class Knoten
         Me.objEl = objEl
     End Sub
 
-    ''' <summary>The child elements of that name; Index counts from 1.</summary>
+    ''' <summary>The child elements of that name.</summary>
     Protected Function Kinder(strName As String) As List(Of XmlElement)
         Return objEl.SelectNodes(strName).Cast(Of XmlElement).ToList()
     End Function
 
+    ''' <summary>The child of that name by its name attribute, or by its place counted from 1.</summary>
     Protected Function Kind(strName As String, Index As Object) As XmlElement
         If TypeOf Index Is String Then Return Kinder(strName).Find(Function(x) x.GetAttribute("name") = CStr(Index))
         Return Kinder(strName)(CInt(Index) - 1)
+    End Function
+
+    ''' <summary>For Each goes over no collection but Tables.</summary>
+    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+        Throw New NotImplementedException()
     End Function
 End Class
 
@@ -126,7 +133,7 @@ Public Class Tables
         Throw New NotImplementedException()
     End Function
 
-    Public Function GetEnumerator() As IEnumerator Implements SolidEdgeDraft.Tables.GetEnumerator, IEnumerable.GetEnumerator
+    Public Shadows Function GetEnumerator() As IEnumerator Implements SolidEdgeDraft.Tables.GetEnumerator
         Return Kinder("Table").Select(Function(x) New Table(objDraft, x)).GetEnumerator()
     End Function
 End Class
@@ -179,10 +186,6 @@ Public Class TableTitles
     Public Function Item(Index As Object) As SolidEdgeDraft.TableTitle Implements SolidEdgeDraft.TableTitles.Item
         Return New Text(objDraft, Kind("Title", Index))
     End Function
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Throw New NotImplementedException()
-    End Function
 End Class
 
 ''' <summary>The text of a title or a cell.</summary>
@@ -221,10 +224,6 @@ Public Class TableColumns
 
     Public Function Item(Index As Object) As SolidEdgeDraft.TableColumn Implements SolidEdgeDraft.TableColumns.Item
         Return New TableColumn(objDraft, Kind("Column", Index))
-    End Function
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Throw New NotImplementedException()
     End Function
 End Class
 
@@ -300,10 +299,6 @@ Public Class TableRows
         objDraft.Speichern()
         Return New TableRow(objDraft, objRow)
     End Function
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Throw New NotImplementedException()
-    End Function
 End Class
 
 Public Class TableRow
@@ -341,10 +336,6 @@ Public Class PropertySets
     Public Function Item(vIndex As Object) As SolidEdgeFramework.Properties Implements SolidEdgeFramework.PropertySets.Item
         Return New Properties(objDraft, Kind("Properties", vIndex))
     End Function
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Throw New NotImplementedException()
-    End Function
 End Class
 
 Public Class Properties
@@ -369,10 +360,6 @@ Public Class Properties
 
     Public Function Item(vIndex As Object) As SolidEdgeFramework.Property Implements SolidEdgeFramework.Properties.Item
         Return New [Property](objDraft, Kind("Property", vIndex))
-    End Function
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Throw New NotImplementedException()
     End Function
 End Class
 
