@@ -64,9 +64,9 @@ Friend Module Hilfe
   End Function
 
   ''' <summary>Calls a private step or handler of the form.</summary>
-  Friend Sub Rufe(objForm As Form, strName As String, Optional e As EventArgs = Nothing)
+  Friend Sub Rufe(objForm As Form, strName As String)
     Dim objStep As MethodInfo = objForm.GetType.GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Instance)
-    objStep.Invoke(objForm, If(objStep.GetParameters.Length = 0, Nothing, {objForm, If(e, EventArgs.Empty)}))
+    objStep.Invoke(objForm, If(objStep.GetParameters.Length = 0, Nothing, {objForm, EventArgs.Empty}))
   End Sub
 
   ''' <summary>The grid's rows, cells joined by "|".</summary>
