@@ -54,24 +54,26 @@ Module SERevTabSet
         Dim xmlreader As Xml.XmlReader
         xmlreader = New Xml.XmlTextReader("SERevTabelle.xml") With {.XmlResolver = Nothing}
 
-        Do While (xmlreader.Read())
-            Select Case xmlreader.NodeType
-                Case Xml.XmlNodeType.Element
-                    Console.WriteLine(("Es folgt ein Element vom Typ " + xmlreader.Name))
-                    If (xmlreader.AttributeCount > 0) Then
-                        While (xmlreader.MoveToNextAttribute())
-                            Console.WriteLine(("Feldname: " _
-                                            + (xmlreader.Name + (" -> Feldwert: " + xmlreader.Value))))
-                        End While
-                    End If
-                Case Xml.XmlNodeType.Text
-                    Console.WriteLine(("Es folgt ein Text: " + xmlreader.Value))
-                Case Xml.XmlNodeType.Comment
-                    Console.WriteLine(("Es folgt ein Kommentar: " + xmlreader.Value))
-            End Select
-        Loop
-
-        xmlreader.Close()
+        Try
+            Do While (xmlreader.Read())
+                Select Case xmlreader.NodeType
+                    Case Xml.XmlNodeType.Element
+                        Console.WriteLine(("Es folgt ein Element vom Typ " + xmlreader.Name))
+                        If (xmlreader.AttributeCount > 0) Then
+                            While (xmlreader.MoveToNextAttribute())
+                                Console.WriteLine(("Feldname: " _
+                                                + (xmlreader.Name + (" -> Feldwert: " + xmlreader.Value))))
+                            End While
+                        End If
+                    Case Xml.XmlNodeType.Text
+                        Console.WriteLine(("Es folgt ein Text: " + xmlreader.Value))
+                    Case Xml.XmlNodeType.Comment
+                        Console.WriteLine(("Es folgt ein Kommentar: " + xmlreader.Value))
+                End Select
+            Loop
+        Finally
+            xmlreader.Close()
+        End Try
         xmlreader = Nothing
 
     End Sub
