@@ -258,20 +258,20 @@ Public Class SERevTab
       ' iRev, iName and iDate rely on this 1-based alignment.
       .Add("ID")
 
-      For iRow = 1 To SolidEdge.objTable.Columns.Count
+      For iCol = 1 To SolidEdge.objTable.Columns.Count
         Dim strTitel As String
-        strTitel = SolidEdge.objTable.Columns.Item(iRow).Header
+        strTitel = SolidEdge.objTable.Columns.Item(iCol).Header
 
         .Add(strTitel)
         ' Headers must equal the configured names exactly. A header that matches none leaves its
         ' index unset here.
         Select Case strTitel
           Case SERevTabSet.strRev
-            SERevTabSet.iRev = iRow
+            SERevTabSet.iRev = iCol
           Case SERevTabSet.strName
-            SERevTabSet.iName = iRow
+            SERevTabSet.iName = iCol
           Case SERevTabSet.strDate
-            SERevTabSet.iDate = iRow
+            SERevTabSet.iDate = iCol
         End Select
       Next
     End With
@@ -289,20 +289,20 @@ Public Class SERevTab
 
       SolidEdge.SetzeAlignments()
       With SolidEdge.objTable
-        For iRow = 1 To SolidEdge.objTable.Columns.Count
+        For iCol = 1 To SolidEdge.objTable.Columns.Count
           ' Drawing column widths are scaled by iRelation to grid pixels.
-          dgvRevisions.Columns(iRow).Width = CInt(.Columns.Item(iRow).Width * SERevTabSet.iRelation)
-          dgvRevisions.Columns(iRow).DefaultCellStyle.Alignment = CType(SolidEdge.dicAlignments.Item(CShort(.Columns.Item(iRow).DataAlignment)), DataGridViewContentAlignment)
+          dgvRevisions.Columns(iCol).Width = CInt(.Columns.Item(iCol).Width * SERevTabSet.iRelation)
+          dgvRevisions.Columns(iCol).DefaultCellStyle.Alignment = CType(SolidEdge.dicAlignments.Item(CShort(.Columns.Item(iCol).DataAlignment)), DataGridViewContentAlignment)
         Next
 
-        ' Here iCol counts drawing rows and iRow counts columns. Reading stops at the first row
-        ' whose first cell is empty, so rows after a blank one are never loaded.
-        For iCol = 1 To .Rows.Count
-          If .Item(iCol, 1).value = "" Then Exit For
+        ' Reading stops at the first row whose first cell is empty, so rows after a blank one are
+        ' never loaded.
+        For iRow = 1 To .Rows.Count
+          If .Item(iRow, 1).value = "" Then Exit For
           Dim drDataRow As DataRow
           drDataRow = SERevTabSet.dtRevisions.NewRow
-          For iRow = 1 To .Columns.Count
-            drDataRow.Item(iRow) = .Item(iCol, iRow).value
+          For iCol = 1 To .Columns.Count
+            drDataRow.Item(iCol) = .Item(iRow, iCol).value
           Next
           SERevTabSet.dtRevisions.Rows.Add(drDataRow)
         Next
