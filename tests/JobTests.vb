@@ -21,7 +21,7 @@ Public Class JobTests
   <Fact>
   Public Sub AtTheMaximumNewEntryAsksToDropTheFirstRow()
     Dim objForm As SERevTab.SERevTab = Starte()
-    SERevTab.SERevTabSet.iColMax = 2
+    SERevTab.SERevTabSet.iRowMax = 2
     Assert.Single(Meldungen(Sub() Rufe(objForm, "btnNeu_Click"), DialogResult.No))
     Assert.Equal(2, Gitter(objForm).Length)
 

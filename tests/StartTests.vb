@@ -45,7 +45,7 @@ Public Class StartTests
     Assert.Empty(Meldungen(Sub() Rufe(New SERevTab.SERevTab, "LeseSettings")))
     ' Keys are lower-cased; a user without login name is skipped; max 0 means 1000 rows.
     Assert.Equal({"mmuster"}, SERevTab.SERevTabSet.dicUser.Keys)
-    Assert.Equal(1000, SERevTab.SERevTabSet.iColMax)
+    Assert.Equal(1000, SERevTab.SERevTabSet.iRowMax)
   End Sub
 
   <Fact>

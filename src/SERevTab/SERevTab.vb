@@ -165,9 +165,9 @@ Public Class SERevTab
       SERevTabSet.oNode = SERevTabSet.objXML.SelectSingleNode(SERevTabSet.sNodes)
       SERevTabSet.strTitel = SolidEdge.LeseAttribute(SERevTabSet.oNode, "name")
 
-      SERevTabSet.iColMax = CInt(SolidEdge.LeseAttribute(SERevTabSet.oNode, "max"))
+      SERevTabSet.iRowMax = CInt(SolidEdge.LeseAttribute(SERevTabSet.oNode, "max"))
       ' A max of 0 is treated as a limit of 1000 rows.
-      If SERevTabSet.iColMax = 0 Then SERevTabSet.iColMax = 1000
+      If SERevTabSet.iRowMax = 0 Then SERevTabSet.iRowMax = 1000
       SERevTabSet.strDatum = SolidEdge.LeseAttribute(SERevTabSet.oNode, "datum")
 
     Catch ex As Exception
@@ -316,9 +316,9 @@ Public Class SERevTab
     Dim strUserShort As String = My.User.Name.ToString.Split(CChar("\"))(1).ToLower
     ' At the limit, the user may drop the oldest (first) row to make room; answering No adds
     ' nothing.
-    If (SERevTabSet.dtRevisions.Rows.Count >= SERevTabSet.iColMax) Then
+    If (SERevTabSet.dtRevisions.Rows.Count >= SERevTabSet.iRowMax) Then
       Select Case MessageBox.Show("ACHTUNG:" & vbNewLine & _
-                                  "Maximale Anzahl " & CStr(SERevTabSet.iColMax) & " von Zeilen wurde erreicht!" & vbNewLine & vbNewLine & _
+                                  "Maximale Anzahl " & CStr(SERevTabSet.iRowMax) & " von Zeilen wurde erreicht!" & vbNewLine & vbNewLine & _
                                   "Soll die erste Zeile aus der Liste gelöscht werden?", "ACHTUNG", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
         Case Windows.Forms.DialogResult.Yes
           SERevTabSet.dtRevisions.Rows(0).Delete()

@@ -30,7 +30,7 @@ Module SERevTabSet
     Public dicUser As Dictionary(Of String, String) = New Dictionary(Of String, String)
     Public bsRevision As BindingSource = New BindingSource
     Public iRelation As Integer = 5000
-    Public iColMax As Integer = 7
+    Public iRowMax As Integer = 7
 
     Public Function Ausrichtung(ByVal iWie As Integer) As Integer
         Ausrichtung = 0
