@@ -54,10 +54,10 @@ Public Class SERevTab
 
     '*****************************************
     '*** Registry auslesen, ggf. erzeugen  ***'
-    SERevTabSet.regApp = Registry.CurrentUser.OpenSubKey("SOFTWARE\CadCam\SERevTab", True)
+    SERevTabSet.regApp = Registry.CurrentUser.OpenSubKey(SERevTabSet.sAppReg, True)
     ' The key is opened writable because the Closing handler writes the position back. If it is
     ' missing it is created, so first runs read the defaults.
-    If SERevTabSet.regApp Is Nothing Then SERevTabSet.regApp = Registry.CurrentUser.CreateSubKey("SOFTWARE\CadCam\SERevTab")
+    If SERevTabSet.regApp Is Nothing Then SERevTabSet.regApp = Registry.CurrentUser.CreateSubKey(SERevTabSet.sAppReg)
 
     If SERevTabSet.regApp IsNot Nothing Then
       Dim strBuffer As String = ""
