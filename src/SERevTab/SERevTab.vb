@@ -292,7 +292,7 @@ Public Class SERevTab
         For iCol = 1 To SolidEdge.objTable.Columns.Count
           ' Drawing column widths are scaled by iRelation to grid pixels.
           dgvRevisions.Columns(iCol).Width = CInt(.Columns.Item(iCol).Width * SERevTabSet.iRelation)
-          dgvRevisions.Columns(iCol).DefaultCellStyle.Alignment = CType(SolidEdge.dicAlignments.Item(CShort(.Columns.Item(iCol).DataAlignment)), DataGridViewContentAlignment)
+          dgvRevisions.Columns(iCol).DefaultCellStyle.Alignment = SolidEdge.dicAlignments.Item(CShort(.Columns.Item(iCol).DataAlignment))
         Next
 
         ' Reading stops at the first row whose first cell is empty, so rows after a blank one are
@@ -313,7 +313,7 @@ Public Class SERevTab
 
 #Region "Private Sub btnNeu_Click"
   Private Sub btnNeu_Click(sender As System.Object, e As System.EventArgs) Handles btnNeu.Click
-    Dim strUserShort As String = My.User.Name.ToString.Split(CChar("\"))(1).ToLower
+    Dim strUserShort As String = My.User.Name.Split("\"c)(1).ToLower
     ' At the limit, the user may drop the oldest (first) row to make room; answering No adds
     ' nothing.
     If (SERevTabSet.dtRevisions.Rows.Count >= SERevTabSet.iRowMax) Then
