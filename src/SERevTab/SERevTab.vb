@@ -384,7 +384,7 @@ Public Class SERevTab
   End Sub
 #End Region
 
-#Region "Private Sub btnDelete_Click"
+#Region "Private Sub LeereTabelle()"
   Private Sub LeereTabelle()
     Dim iRow, iCol As Integer
     iRow = 0
@@ -399,7 +399,7 @@ Public Class SERevTab
   End Sub
 #End Region
 
-#Region "Private Sub btnDeleteRow_Click"
+#Region "Private Sub LöscheZeilen()"
   Private Sub LöscheZeilen()
     Dim iRow As Integer = 0
     With SolidEdge.objTable
